@@ -1223,9 +1223,22 @@ laneCableNone:
 
         strChkNowStatusFile = PathName & "\status\nowstatus.bat"
 
-        ' On the first click these fields are still Nothing, which VB compares equal to "", so the
-        ' fallback hosts go into the batch. The ini values read further down only apply to later
-        ' clicks.
+        Dim strString As String
+        strString = Space(255)
+
+        'Ping1取得
+        IniFileName = PathName & "\data.ini"
+        IniGet = IniFileHandler.GetPrivateProfileString("chkPing", "Ping1", "", strString, Len(strString), IniFileName)
+        IniGetString = Strings.Left(strString, InStr(strString, vbNullChar) - 1)
+        iniPingTargetIP01 = IniGetString
+
+        'Ping2取得
+        IniFileName = PathName & "\data.ini"
+        IniGet = IniFileHandler.GetPrivateProfileString("chkPing", "Ping2", "", strString, Len(strString), IniFileName)
+        IniGetString = Strings.Left(strString, InStr(strString, vbNullChar) - 1)
+        iniPingTargetIP02 = IniGetString
+
+        ' An empty or malformed ini value gives the fallback host.
         If iniPingTargetIP01 = "" OrElse Uri.CheckHostName(iniPingTargetIP01) = UriHostNameType.Unknown Then
             iniPingTargetIP01 = "203.139.161.41"
         Else
@@ -1295,34 +1308,6 @@ laneCableNone:
 
         lblAutoKekka.BackColor = Color.Gray
         GroupBox1.BackColor = Color.Gray
-
-        Dim strString As String
-        strString = Space(255)
-
-        'Ping1取得
-        IniFileName = PathName & "\data.ini"
-        IniGet = IniFileHandler.GetPrivateProfileString("chkPing", "Ping1", "", strString, Len(strString), IniFileName)
-        IniGetString = Strings.Left(strString, InStr(strString, vbNullChar) - 1)
-        iniPingTargetIP01 = IniGetString
-
-        'Ping2取得
-        IniFileName = PathName & "\data.ini"
-        IniGet = IniFileHandler.GetPrivateProfileString("chkPing", "Ping2", "", strString, Len(strString), IniFileName)
-        IniGetString = Strings.Left(strString, InStr(strString, vbNullChar) - 1)
-        iniPingTargetIP02 = IniGetString
-
-        '----------------------------------------------------------
-        If iniPingTargetIP01 = "" Then
-            iniPingTargetIP01 = "203.139.161.41"
-        Else
-        End If
-
-
-        If iniPingTargetIP02 = "" Then
-            iniPingTargetIP02 = "203.139.160.75"
-        Else
-        End If
-        '----------------------------------------------------------
 
         bwPingCheck.RunWorkerAsync()
 
