@@ -57,8 +57,10 @@ Public Module Ui
         End While
     End Sub
 
-    ''' <summary>The open window of type T, once it is shown.</summary>
-    Public Function OpenForm(Of T As Form)() As T
+    ''' <summary>Clicks one of Form1's menu items and returns the dialog that it opens.</summary>
+    Public Function OpenDialog(Of T As Form)(menu As Func(Of Form1, ToolStripMenuItem)) As T
+        WaitFor("last dialog closed", Function() Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal))
+        Post(Sub() menu(Main()).PerformClick())
         Dim found As T = Nothing
         WaitFor(GetType(T).Name, Function()
                                      found = Application.OpenForms.OfType(Of T)().FirstOrDefault()
@@ -111,7 +113,16 @@ Public Module Ui
 
     ''' <summary>Removes what the program leaves beside its executable.</summary>
     Public Sub CleanFolder()
-        Run(Sub() Global.rIPAutoSelector.My.MyProject.Forms.Form1 = Nothing)
+        Run(Sub()
+                With Global.rIPAutoSelector.My.MyProject.Forms
+                    .fmIPCreate = Nothing
+                    .fmIPManagement = Nothing
+                    .fmOprion = Nothing
+                    .fmSerialTouroku = Nothing
+                    .fmVersion = Nothing
+                    .Form1 = Nothing
+                End With
+            End Sub)
         File.Delete(Path.Combine(Folder, "data.ini"))
         For Each bat In Directory.GetFiles(Folder, "*.bat")
             File.Delete(bat)
