@@ -87,21 +87,18 @@ Public Class DialogTests
     <Fact>
     Public Sub NewFileRejectsABadAddressAndAnEmptyAdapter()
         Dim create = OpenDialog(Of fmIPCreate)(Function(f) f.新規追加NToolStripMenuItem)
-        Post(Sub()
-                 create.cboAdpName.Text = "ローカル エリア接続"
-                 create.txtNewIPadd.Text = "192.168.1.300"
-                 create.txtNewSubIP.Text = "255.255.255.0"
-                 create.txtNewDefGW.Text = "192.168.1.1"
-                 create.btnCreateFile.PerformClick()
-             End Sub)
-        Assert.Equal("正確に「IPアドレス」を入力して下さい。", CloseMessageBox())
-
-        Post(Sub()
-                 create.cboAdpName.Text = ""
-                 create.txtNewIPadd.Text = "192.168.1.30"
-                 create.btnCreateFile.PerformClick()
-             End Sub)
-        Assert.Equal("アダプタ名を選択してください。", CloseMessageBox())
+        Assert.Equal("正確に「IPアドレス」を入力して下さい。", MessageFrom(Sub()
+                                                                       create.cboAdpName.Text = "ローカル エリア接続"
+                                                                       create.txtNewIPadd.Text = "192.168.1.300"
+                                                                       create.txtNewSubIP.Text = "255.255.255.0"
+                                                                       create.txtNewDefGW.Text = "192.168.1.1"
+                                                                       create.btnCreateFile.PerformClick()
+                                                                   End Sub))
+        Assert.Equal("アダプタ名を選択してください。", MessageFrom(Sub()
+                                                              create.cboAdpName.Text = ""
+                                                              create.txtNewIPadd.Text = "192.168.1.30"
+                                                              create.btnCreateFile.PerformClick()
+                                                          End Sub))
         Assert.Equal({"sample_192.168.0.100.bat"}, Directory.GetFiles(Folder, "*.bat").Select(Function(f) Path.GetFileName(f)).ToArray())
     End Sub
 
@@ -150,8 +147,7 @@ Public Class DialogTests
     Public Sub DLDeletesTheSelectedFileOnly()
         WriteBat("office.bat", "@echo off")
         Run(Sub() Main().lstBatFile.Items.AddRange({"office.bat", "sample_192.168.0.100.bat"}))
-        Post(Sub() Main().btnDL.PerformClick())
-        Assert.StartsWith("対象となる削除するファイルが選択されていません。", CloseMessageBox())
+        Assert.StartsWith("対象となる削除するファイルが選択されていません。", MessageFrom(Sub() Main().btnDL.PerformClick()))
         Assert.Equal(2, Directory.GetFiles(Folder, "*.bat").Length)
 
         Run(Sub()
@@ -165,11 +161,10 @@ Public Class DialogTests
     <Fact>
     Public Sub WrongSerialIsRefusedAndNothingIsStored()
         Dim serial = OpenDialog(Of fmSerialTouroku)(Function(f) f.シリアル登録SNToolStripMenuItem)
-        Post(Sub()
-                 serial.txtSN.Text = "wrong-serial"
-                 serial.btnSN_Touroku.PerformClick()
-             End Sub)
-        Assert.StartsWith("シリアルナンバーが違います。", CloseMessageBox())
+        Assert.StartsWith("シリアルナンバーが違います。", MessageFrom(Sub()
+                                                                 serial.txtSN.Text = "wrong-serial"
+                                                                 serial.btnSN_Touroku.PerformClick()
+                                                             End Sub))
         Assert.Equal("", Run(Function() serial.txtSN.Text))
         Assert.Equal("", Ini("s", "n"))
         Assert.Equal("残り60回", Run(Function() Main().lblNokoriKaisuu.Text))

@@ -40,9 +40,22 @@ Public Module Ui
         Pump.Invoke(a)
     End Sub
 
-    ''' <summary>For a handler that opens a modal window: returns at once.</summary>
-    Public Sub Post(a As Action)
-        Pump.BeginInvoke(a)
+    ''' <summary>For a handler that opens a modal window: returns at once, with an event that is
+    ''' set when the handler has returned.</summary>
+    Private Function Post(a As Action) As ManualResetEvent
+        Dim done As New ManualResetEvent(False)
+        Pump.BeginInvoke(Sub()
+                             Try
+                                 a()
+                             Finally
+                                 done.Set()
+                             End Try
+                         End Sub)
+        Return done
+    End Function
+
+    Private Sub Await(done As ManualResetEvent, what As String)
+        If Not done.WaitOne(20000) Then Throw New TimeoutException(what)
     End Sub
 
     Public Function Main() As Form1
@@ -57,10 +70,15 @@ Public Module Ui
         End While
     End Sub
 
-    ''' <summary>Clicks one of Form1's menu items and returns the dialog that it opens.</summary>
+    Private lastDialog As New ManualResetEvent(True)
+
+    ''' <summary>
+    ''' Clicks one of Form1's menu items and returns the dialog that it opens, once the last
+    ''' dialog's handler has returned.
+    ''' </summary>
     Public Function OpenDialog(Of T As Form)(menu As Func(Of Form1, ToolStripMenuItem)) As T
-        WaitFor("last dialog closed", Function() Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal))
-        Post(Sub() menu(Main()).PerformClick())
+        Await(lastDialog, "last dialog")
+        lastDialog = Post(Sub() menu(Main()).PerformClick())
         Dim found As T = Nothing
         WaitFor(GetType(T).Name, Function()
                                      found = Application.OpenForms.OfType(Of T)().FirstOrDefault()
@@ -69,18 +87,24 @@ Public Module Ui
         Return found
     End Function
 
-    ''' <summary>Waits for the open message box, closes it and returns its text.</summary>
-    Public Function CloseMessageBox() As String
+    ''' <summary>
+    ''' Runs a handler that shows a message box, closes the box, waits for the handler to return
+    ''' and gives the box's text.
+    ''' </summary>
+    Public Function MessageFrom(handler As Action) As String
+        Dim done = Post(handler)
         Dim box As Form = Nothing
         WaitFor("message box", Function()
                                    box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
                                    Return box IsNot Nothing
                                End Function, 20)
-        Return Run(Function()
-                       Dim text = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
-                       box.Close()
-                       Return text
-                   End Function)
+        Dim text = Run(Function()
+                           Dim shown = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                           box.Close()
+                           Return shown
+                       End Function)
+        Await(done, "handler after message box")
+        Return text
     End Function
 
     ''' <summary>
