@@ -4,7 +4,6 @@ Imports System.IO
 Public Class BatchFileTests
     Implements IDisposable
 
-    Private Const Passed As String = "ネットワーク通信可能"
     Private Const Failed As String = "ネットワーク通信不可...."
 
     Public Sub New()
@@ -19,12 +18,6 @@ Public Class BatchFileTests
         Return Run(Function() Main().lblAutoKekka.Text)
     End Function
 
-    ''' <summary>Starts the program and waits for the automatic check after start to end.</summary>
-    Private Shared Sub LaunchAndWait(ping1 As String)
-        Launch(ping1)
-        WaitFor("start check", Function() Main().lblAutoKekka.Text = Passed OrElse Main().lblAutoKekka.Text = Failed)
-    End Sub
-
     Private Shared Sub AddOfficeBat()
         WriteBat("office.bat", "@echo off", "echo IPアドレス 10.1.2.3 設定中...",
                  "netsh interface ip set address ""ローカル エリア接続"" static 10.1.2.3 255.0.0.0 10.0.0.1 1", "exit")
@@ -32,7 +25,7 @@ Public Class BatchFileTests
 
     <Fact>
     Public Sub ManualSetRunsTheChosenFileThenPings()
-        LaunchAndWait("127.0.0.1")
+        LaunchAndWait()
         Using out As New StdoutCapture()
             Run(Sub()
                     Main().lstBatFile.SelectedItem = "sample_192.168.0.100.bat"
@@ -52,10 +45,10 @@ Public Class BatchFileTests
 
     <Fact>
     Public Sub ResetRunsNoFileWhileThePingAnswers()
-        LaunchAndWait("127.0.0.1")
+        LaunchAndWait()
         AddOfficeBat()
         Using out As New StdoutCapture()
-            Run(Sub() Main().btnManualAutoIPSetting.PerformClick())
+            Run(Sub() Main().自動再設定AToolStripMenuItem.PerformClick())
             WaitFor("reset", Function() Main().lblMsg.Text = "正常にネットワーク通信が可能です。")
             Assert.DoesNotContain("設定中...", out.Text())
         End Using
@@ -64,7 +57,7 @@ Public Class BatchFileTests
 
     <Fact>
     Public Sub ResetTriesEachFileButTheCurrentAddressWhenNoPingAnswers()
-        LaunchAndWait("127.0.0.1")
+        LaunchAndWait()
         AddOfficeBat()
         SetPings("nohost.invalid", "nohost.invalid")
         Using out As New StdoutCapture()
@@ -101,7 +94,7 @@ Public Class BatchFileTests
 
     <Fact>
     Public Sub StatusCheckRunsNowStatusBatAndPings()
-        LaunchAndWait("127.0.0.1")
+        LaunchAndWait()
         Using out As New StdoutCapture()
             Run(Sub() Main().btnStatus.PerformClick())
             Assert.False(Run(Function() Main().btnStatus.Enabled))

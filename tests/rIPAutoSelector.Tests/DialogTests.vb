@@ -6,8 +6,7 @@ Public Class DialogTests
 
     Public Sub New()
         CleanFolder()
-        Launch()
-        Run(Sub() Main().tmrIPAutoSet.Stop())
+        LaunchAndWait()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -146,7 +145,7 @@ Public Class DialogTests
     <Fact>
     Public Sub DLDeletesTheSelectedFileOnly()
         WriteBat("office.bat", "@echo off")
-        Run(Sub() Main().lstBatFile.Items.AddRange({"office.bat", "sample_192.168.0.100.bat"}))
+        LaunchAndWait()
         Assert.StartsWith("対象となる削除するファイルが選択されていません。", MessageFrom(Sub() Main().btnDL.PerformClick()))
         Assert.Equal(2, Directory.GetFiles(Folder, "*.bat").Length)
 

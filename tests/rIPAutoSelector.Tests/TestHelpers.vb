@@ -120,6 +120,12 @@ Public Module Ui
             End Sub)
     End Sub
 
+    ''' <summary>Starts the program and waits for the automatic check after start to end.</summary>
+    Public Sub LaunchAndWait()
+        Launch()
+        WaitFor("start check", Function() Main().lblAutoKekka.Text = "ネットワーク通信可能" OrElse Main().lblAutoKekka.Text = "ネットワーク通信不可....")
+    End Sub
+
     Public Sub SetPings(ping1 As String, ping2 As String)
         Ini("chkPing", "Ping1", ping1)
         Ini("chkPing", "Ping2", ping2)
