@@ -192,6 +192,9 @@ Public Class Form1
 
                         ' DNSサーバの情報
                         If ipProperties.DnsAddresses.Count > 0 Then
+                            ' The first server read becomes the primary, the last of the rest the
+                            ' secondary.
+                            myDNS01 = ""
                             For Each dns As IPAddress In ipProperties.DnsAddresses
 
                                 If myDNS01 = "" Then
@@ -612,9 +615,11 @@ laneCableNone:
     ''' <summary>
     ''' Pings Ping1, then Ping2 only if Ping1 fails; either reply gives True. A host that cannot be
     ''' resolved makes Network.Ping throw, which is caught and returned as False. The parameter is
-    ''' ByVal, so setting it does not reach the caller. Called from BackgroundWorker threads.
+    ''' ByVal, so setting it does not reach the caller. Called from BackgroundWorker threads, so
+    ''' the ini values are read into locals and the label is set on the form's thread.
     ''' </summary>
     Public Function subPingCheck(ByVal ans_ping_check As String) As Boolean
+        Dim IniFileName, IniGetString As String
         Dim strGetIPAdd01 As String
         Dim strGetIPAdd02 As String
 
@@ -648,7 +653,7 @@ laneCableNone:
             ' The empty Then branch is the Ping1 success case; it falls through to Return True.
             If My.Computer.Network.Ping(strGetIPAdd01) Then
             ElseIf My.Computer.Network.Ping(strGetIPAdd02) Then
-                lblMsg.Text = strGetIPAdd01 & " へのPing送信失敗"
+                Invoke(New MethodInvoker(Sub() lblMsg.Text = strGetIPAdd01 & " へのPing送信失敗"))
 
             Else
                 ans_ping_check = False
@@ -710,7 +715,11 @@ laneCableNone:
         lstBatFile.Items.Clear()
         lstIP.Items.Clear()
 
-        bwIPAutoSetStart.RunWorkerAsync()
+        Try
+            bwIPAutoSetStart.RunWorkerAsync()
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
     End Sub
 
@@ -795,6 +804,7 @@ laneCableNone:
             pp = Process.Start(doManualBatFileAllPath)
             pp.WaitForExit()
         Catch ex As Exception
+            RsltPing = False
             Exit Sub
         End Try
 
@@ -803,6 +813,7 @@ laneCableNone:
         Thread.Sleep(3000)
 
         '------------------------------------------------------------------------------------
+        Dim IniFileName, IniGetString As String
         Dim strGetIPAdd01 As String
         Dim strGetIPAdd02 As String
 
@@ -853,7 +864,7 @@ laneCableNone:
 
             Try
                 If My.Computer.Network.Ping(strGetIPAdd02) Then
-                    lblMsg.Text = strGetIPAdd01 & " へのPing送信失敗"
+                    Invoke(New MethodInvoker(Sub() lblMsg.Text = strGetIPAdd01 & " へのPing送信失敗"))
                     RsltPing = True
                     Exit Sub
                 Else
@@ -1010,8 +1021,6 @@ laneCableNone:
         doManualBatFileAllPath = PathName & "\" & setManualBatFile
         '実行したバッチファイルの削除専用フルパス。拡張子.BAT含む
 
-        lblMsg.Text = setManualBatFile & "ファイルを削除しました。"
-
         Dim delete_AutoIPSetFile As String
 
         delete_AutoIPSetFile = lstBatFile.SelectedItem.ToString
@@ -1022,6 +1031,7 @@ laneCableNone:
             FileNameFull = PathName & "\" & delete_AutoIPSetFile
 
             System.IO.File.Delete(FileNameFull)
+            lblMsg.Text = setManualBatFile & "ファイルを削除しました。"
         Catch ex As Exception
             MsgBox("ファイルが見つからないか、他のプログラムで使用中です。")
         End Try
@@ -1133,7 +1143,7 @@ laneCableNone:
     ''' <summary>
     ''' Called on bwPingCheck's worker thread. Returns False at once when only the loopback address
     ''' is found; otherwise returns the subPingCheck result. ans_ping is ByVal, so assigning it
-    ''' stays local.
+    ''' stays local. The list timer is started on the form's thread, whose message loop runs it.
     ''' </summary>
     Public Function Ping_Check_Only(ByVal ans_ping As String) As Boolean
         Dim ans_ipAutoSet_check As Integer = 1
@@ -1142,13 +1152,13 @@ laneCableNone:
 
         If ans_ipAutoSet_check = 127 Then
             tmr_listIPView.Interval = 1000
-            tmr_listIPView.Start()
+            Invoke(New MethodInvoker(AddressOf tmr_listIPView.Start))
             ans_ping = False
 
             Return False
         Else
             tmr_listIPView.Interval = 1000
-            tmr_listIPView.Start()
+            Invoke(New MethodInvoker(AddressOf tmr_listIPView.Start))
         End If
 
         '-----------------------------------------------------------------
@@ -1179,7 +1189,8 @@ laneCableNone:
 
     ''' <summary>
     ''' Opens status\nowstatus.bat in a console (ipconfig /all and two pings) and runs the ping
-    ''' check alongside it. The button stays disabled until NowStatusBatDo_BW completes.
+    ''' check alongside it. The button stays disabled until NowStatusBatDo_BW completes, or until
+    ''' an early exit below enables it again.
     ''' </summary>
     Private Sub btnStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStatus.Click
 
@@ -1213,6 +1224,9 @@ laneCableNone:
             tmrPgsBar.Enabled = False
             tmrPgsBar.Stop()
 
+            btnStatus.Enabled = True
+            btnStatus.BackColor = Color.PaleGreen
+            btnStatus.ForeColor = Color.ForestGreen
             Exit Sub
         End If
 
@@ -1269,6 +1283,9 @@ laneCableNone:
 
             Catch ex As Exception
                 MsgBox("書き込みを行うファイルが使用中の可能性があります。")
+                btnStatus.Enabled = True
+                btnStatus.BackColor = Color.PaleGreen
+                btnStatus.ForeColor = Color.ForestGreen
                 Exit Sub
             End Try
 
@@ -1618,7 +1635,12 @@ ERRORRW:
                     'addressを見つけた場合静的IPアドレス取り出し
                     firstPoint = InStr(ans_insert2, "static")
                     secondPoint = InStr(firstPoint + 8, ans_insert2, " ")
-                    findNET = Mid(ans_insert2, (firstPoint + 7), (secondPoint - firstPoint - 7))
+                    ' A line in another layout gives Mid a negative length; it then yields no
+                    ' address, and the file is read to its end and run.
+                    Try
+                        findNET = Mid(ans_insert2, (firstPoint + 7), (secondPoint - firstPoint - 7))
+                    Catch ex As Exception
+                    End Try
 
                     ' The flag is cleared only in the skip branch below, so each file is judged on
                     ' its own lines.

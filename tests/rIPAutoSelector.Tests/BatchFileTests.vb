@@ -5,6 +5,9 @@ Public Class BatchFileTests
     Implements IDisposable
 
     Private Const Failed As String = "ネットワーク通信不可...."
+    ''' <summary>An address on stubs/run's veth link that no host holds: a ping to it fails without an
+    ''' error, and nothing leaves the namespace.</summary>
+    Private Const Unanswered As String = "198.51.100.2"
 
     Public Sub New()
         CleanFolder()
@@ -41,6 +44,13 @@ Public Class BatchFileTests
         Run(Sub() Main().btnSelectChange.PerformClick())
         WaitFor("manual set", Function() Main().lblAutoKekka.Text <> "通信状態 確認中. . ." AndAlso Main().lblMsg.Text = "IP手動設定が完了しました。")
         Assert.Equal(Failed, Result())
+
+        SetPings(Unanswered, "127.0.0.1")
+        CrossThreadChecked(Sub()
+                               Run(Sub() Main().btnSelectChange.PerformClick())
+                               WaitFor("manual set", Function() Main().lblAutoKekka.Text <> "通信状態 確認中. . ." AndAlso Main().lblMsg.Text = "IP手動設定が完了しました。")
+                           End Sub)
+        Assert.Equal("ネットワーク通信可", Result())
     End Sub
 
     <Fact>
@@ -48,7 +58,10 @@ Public Class BatchFileTests
         LaunchAndWait()
         AddOfficeBat()
         Using out As New StdoutCapture()
-            Run(Sub() Main().自動再設定AToolStripMenuItem.PerformClick())
+            Run(Sub()
+                    Main().自動再設定AToolStripMenuItem.PerformClick()
+                    Main().自動再設定AToolStripMenuItem.PerformClick()
+                End Sub)
             WaitFor("reset", Function() Main().lblMsg.Text = "正常にネットワーク通信が可能です。")
             Assert.DoesNotContain("設定中...", out.Text())
         End Using
@@ -90,11 +103,22 @@ Public Class BatchFileTests
         End Using
         Assert.Equal(Failed, Result())
         Assert.Equal(2, Items(Function(f) f.lstBatFile).Length)
+
+        CrossThreadChecked(Sub()
+                               Launch(Unanswered, "127.0.0.1")
+                               WaitFor("ping after start", Function() Main().lblMsg.Text.StartsWith("正常に") OrElse Main().lblMsg.Text = "通信状態の確認が出来ませんでした。")
+                           End Sub)
+        Assert.Equal("正常にネットワーク通信が可能です。", Run(Function() Main().lblMsg.Text))
     End Sub
 
     <Fact>
     Public Sub StatusCheckRunsNowStatusBatAndPings()
         LaunchAndWait()
+        Directory.CreateDirectory(Path.Combine(Folder, "status", "nowstatus.bat"))
+        Assert.Equal("書き込みを行うファイルが使用中の可能性があります。", MessageFrom(Sub() Main().btnStatus.PerformClick()))
+        Assert.True(Run(Function() Main().btnStatus.Enabled))
+        Directory.Delete(Path.Combine(Folder, "status", "nowstatus.bat"))
+
         Using out As New StdoutCapture()
             Run(Sub() Main().btnStatus.PerformClick())
             Assert.False(Run(Function() Main().btnStatus.Enabled))

@@ -126,6 +126,17 @@ Public Module Ui
         WaitFor("start check", Function() Main().lblAutoKekka.Text = "ネットワーク通信可能" OrElse Main().lblAutoKekka.Text = "ネットワーク通信不可....")
     End Sub
 
+    ''' <summary>Runs a step with Windows Forms' check on controls touched from another thread, as
+    ''' under a debugger, where such a touch throws.</summary>
+    Public Sub CrossThreadChecked(stepToRun As Action)
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            stepToRun()
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
+    End Sub
+
     Public Sub SetPings(ping1 As String, ping2 As String)
         Ini("chkPing", "Ping1", ping1)
         Ini("chkPing", "Ping2", ping2)
