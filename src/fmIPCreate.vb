@@ -147,7 +147,8 @@ Public Class fmIPCreate
 
         Console.WriteLine("戻り値=" + IP_InsertCheck(NewIPAdd).ToString())
         ' IP_InsertCheck returns True for an empty string, so each check below passes blank
-        ' fields; blank mask and gateway are rejected further down.
+        ' fields; blank address, mask and gateway are rejected further down, and a blank DNS field
+        ' writes no DNS lines.
         chkResult = IP_InsertCheck(NewIPAdd)    ' IPアドレス未入力チェック関数へ
         If chkResult = True Then
             ' IPアドレスOK
@@ -199,7 +200,9 @@ Public Class fmIPCreate
             If txtFileName.Text = "" Then
                 MsgBox("新規ファイル名を記入して下さい。", , "File Name Error")
                 Exit Sub
-
+            ElseIf txtNewIPadd.Text = "" Then
+                MsgBox("IPアドレスを入力してください。", , "IP add Error")
+                Exit Sub
             Else
                 ' ファイル名を定義
                 newFileName = txtFileName.Text
@@ -277,12 +280,16 @@ Public Class fmIPCreate
             sw.Write("echo IPアドレス " + txtNewIPadd.Text + " 設定中..." & sw.NewLine)
             ' The trailing 1 is the gateway metric.
             sw.Write("netsh interface ip set address """ + NewAddapterName + """ static " + txtNewIPadd.Text + " " + txtNewSubIP.Text + " " + txtNewDefGW.Text + " 1" & sw.NewLine)
-            sw.Write("echo DNSアドレス " + txtNewPDNS.Text + " 設定中..." & sw.NewLine)
             ' set dns replaces the whole DNS list with the primary, so it must run before add dns
-            ' appends the secondary at index 2.
-            sw.Write("netsh interface ip set dns """ + NewAddapterName + """ static " + txtNewPDNS.Text + " primary" & sw.NewLine)
-            sw.Write("echo DNSアドレス " + txtNewSDNS.Text + " 設定中..." & sw.NewLine)
-            sw.Write("netsh interface ip add dns """ + NewAddapterName + """ " + txtNewSDNS.Text + " index=2" & sw.NewLine)
+            ' appends the secondary at index 2. netsh rejects either without an address.
+            If txtNewPDNS.Text <> "" Then
+                sw.Write("echo DNSアドレス " + txtNewPDNS.Text + " 設定中..." & sw.NewLine)
+                sw.Write("netsh interface ip set dns """ + NewAddapterName + """ static " + txtNewPDNS.Text + " primary" & sw.NewLine)
+            End If
+            If txtNewSDNS.Text <> "" Then
+                sw.Write("echo DNSアドレス " + txtNewSDNS.Text + " 設定中..." & sw.NewLine)
+                sw.Write("netsh interface ip add dns """ + NewAddapterName + """ " + txtNewSDNS.Text + " index=2" & sw.NewLine)
+            End If
             sw.Write("exit" & sw.NewLine)
 
             ' ファイルを閉じる
@@ -290,9 +297,9 @@ Public Class fmIPCreate
 
         Catch eee As Exception
             ' Any failure while creating or writing the file, not only bad characters, ends here
-            ' with this message.
+            ' with this message, followed by the error itself.
             MsgBox("ファイル名に、「/」・「\」などの記号はご使用できません。 " _
-                   , 0, "File Name Error")
+                   & vbCrLf & eee.Message, 0, "File Name Error")
             Exit Sub
 
         End Try

@@ -41,7 +41,7 @@ Public Class fmIPManagement
                 outsw.Write("netsh interface ip set address " & Chr(34) & txtAdapter.Text & Chr(34) & " dhcp" & outsw.NewLine)
                 outsw.Write("echo DNSアドレス DHCPで 設定中..." & outsw.NewLine)
                 outsw.Write("netsh interface ip set dns " & Chr(34) & txtAdapter.Text & Chr(34) & " dhcp" & outsw.NewLine)
-                outsw.Write("color Of" & outsw.NewLine)
+                outsw.Write("color 0f" & outsw.NewLine)
                 outsw.Write("exit" & outsw.NewLine)
 
                 '閉じる
@@ -66,14 +66,19 @@ Public Class fmIPManagement
                 ' The loader depends on this layout: single spaces between fields and the trailing
                 ' " 1", which gives the gateway a closing space to stop at.
                 outsw.Write("netsh interface ip set address " & Chr(34) & txtAdapter.Text & Chr(34) & " static " & txtIPadd.Text & " " & txtSbIP.Text & " " & txtDefGW.Text & " 1" & outsw.NewLine)
-                outsw.Write("echo DNSアドレス " & txtPDNS.Text & " 設定中..." & outsw.NewLine)
                 ' The loader takes the primary DNS as the text between "static " and " primary".
-                outsw.Write("netsh interface ip set dns " & Chr(34) & txtAdapter.Text & Chr(34) & " static " & txtPDNS.Text & " primary" & outsw.NewLine)
-                outsw.Write("echo DNSアドレス " & txtSDNS.Text & " 設定中..." & outsw.NewLine)
+                ' A blank DNS field writes no lines for it, as netsh rejects them without an address.
+                If txtPDNS.Text <> "" Then
+                    outsw.Write("echo DNSアドレス " & txtPDNS.Text & " 設定中..." & outsw.NewLine)
+                    outsw.Write("netsh interface ip set dns " & Chr(34) & txtAdapter.Text & Chr(34) & " static " & txtPDNS.Text & " primary" & outsw.NewLine)
+                End If
                 ' The loader takes the secondary DNS as the text between the closing quote plus
                 ' one space and " index".
-                outsw.Write("netsh interface ip add dns " & Chr(34) & txtAdapter.Text & Chr(34) & " " & txtSDNS.Text & " index=2" & outsw.NewLine)
-                outsw.Write("color Of" & outsw.NewLine)
+                If txtSDNS.Text <> "" Then
+                    outsw.Write("echo DNSアドレス " & txtSDNS.Text & " 設定中..." & outsw.NewLine)
+                    outsw.Write("netsh interface ip add dns " & Chr(34) & txtAdapter.Text & Chr(34) & " " & txtSDNS.Text & " index=2" & outsw.NewLine)
+                End If
+                outsw.Write("color 0f" & outsw.NewLine)
                 outsw.Write("exit" & outsw.NewLine)
                 '閉じる
                 outsw.Close()
@@ -276,6 +281,8 @@ Public Class fmIPManagement
             System.IO.File.Delete(strTarget)
         Catch ex As Exception
             MsgBox("ファイルが見つからないか、他のプログラムで使用中です。")
+            countComView = 0
+            Exit Sub
         End Try
 
         cmbEditFileName.Items.Clear()

@@ -84,7 +84,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub NewFileRejectsABadAddressAndAnEmptyAdapter()
+    Public Sub NewFileRejectsABadOrBlankAddressAndAnEmptyAdapter()
         Dim create = OpenDialog(Of fmIPCreate)(Function(f) f.新規追加NToolStripMenuItem)
         Assert.Equal("正確に「IPアドレス」を入力して下さい。", MessageFrom(Sub()
                                                                        create.cboAdpName.Text = "ローカル エリア接続"
@@ -98,6 +98,13 @@ Public Class DialogTests
                                                               create.txtNewIPadd.Text = "192.168.1.30"
                                                               create.btnCreateFile.PerformClick()
                                                           End Sub))
+        Assert.Equal("IPアドレスを入力してください。", MessageFrom(Sub()
+                                                               create.cboAdpName.Text = "ローカル エリア接続"
+                                                               create.txtNewIPadd.Text = ""
+                                                               create.chkFileName.Checked = True
+                                                               create.txtFileName.Text = "office"
+                                                               create.btnCreateFile.PerformClick()
+                                                           End Sub))
         Assert.Equal({"sample_192.168.0.100.bat"}, Directory.GetFiles(Folder, "*.bat").Select(Function(f) Path.GetFileName(f)).ToArray())
     End Sub
 
