@@ -959,7 +959,7 @@ laneCableNone:
     Private Sub lstBatFile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBatFile.SelectedIndexChanged
     End Sub
 
-    Private Sub lstBatFile_SelectedIndexDoubleClickChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBatFile.MouseDoubleClick
+    Private Sub lstBatFile_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBatFile.MouseDoubleClick
 
         Try
             setManualBatFile = lstBatFile.SelectedItem.ToString

@@ -32,7 +32,7 @@ Public Class fmIPCreate
     ' ______________________________________________________________
     ' フォームのロード
     ' ______________________________________________________________
-    Private Sub Form5_Load(ByVal sender As Object, _
+    Private Sub fmIPCreate_Load(ByVal sender As Object, _
                 ByVal e As System.EventArgs) Handles MyBase.Load
 
         txtNewIPadd.Select()                        ' 最初にフォーカスを合わせる
@@ -91,7 +91,7 @@ Public Class fmIPCreate
     ''' Only the close button runs this refresh; closing the window by other means leaves Form1's
     ''' list unchanged.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
 
         ' Form1の一覧を一旦クリア
         Form1.lstBatFile.Items.Clear()

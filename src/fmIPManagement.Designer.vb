@@ -23,7 +23,7 @@ Partial Class fmIPManagement
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(fmIPManagement))
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnChange = New System.Windows.Forms.Button()
         Me.cmbEditFileName = New System.Windows.Forms.ComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -39,20 +39,20 @@ Partial Class fmIPManagement
         Me.txtPDNS = New System.Windows.Forms.TextBox()
         Me.txtSDNS = New System.Windows.Forms.TextBox()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.btnClose = New System.Windows.Forms.Button()
         Me.btnBatDel = New System.Windows.Forms.Button()
         Me.lblChangeMsg = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
-        'Button1
+        'btnChange
         '
-        Me.Button1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.Button1.Location = New System.Drawing.Point(181, 255)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(91, 33)
-        Me.Button1.TabIndex = 8
-        Me.Button1.Text = "設定変更(&E)"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnChange.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.btnChange.Location = New System.Drawing.Point(181, 255)
+        Me.btnChange.Name = "btnChange"
+        Me.btnChange.Size = New System.Drawing.Size(91, 33)
+        Me.btnChange.TabIndex = 8
+        Me.btnChange.Text = "設定変更(&E)"
+        Me.btnChange.UseVisualStyleBackColor = True
         '
         'cmbEditFileName
         '
@@ -192,14 +192,14 @@ Partial Class fmIPManagement
         Me.Label8.TabIndex = 16
         Me.Label8.Text = "※ローカル エリア接続等"
         '
-        'Button2
+        'btnClose
         '
-        Me.Button2.Location = New System.Drawing.Point(198, 295)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(74, 33)
-        Me.Button2.TabIndex = 9
-        Me.Button2.Text = "閉じる(&C)"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btnClose.Location = New System.Drawing.Point(198, 295)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(74, 33)
+        Me.btnClose.TabIndex = 9
+        Me.btnClose.Text = "閉じる(&C)"
+        Me.btnClose.UseVisualStyleBackColor = True
         '
         'btnBatDel
         '
@@ -229,7 +229,7 @@ Partial Class fmIPManagement
         Me.ClientSize = New System.Drawing.Size(296, 341)
         Me.Controls.Add(Me.lblChangeMsg)
         Me.Controls.Add(Me.btnBatDel)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.Label8)
         Me.Controls.Add(Me.txtSDNS)
         Me.Controls.Add(Me.txtPDNS)
@@ -245,7 +245,7 @@ Partial Class fmIPManagement
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.cmbEditFileName)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnChange)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "fmIPManagement"
         Me.Text = "自動IP設定用ファイルの編集"
@@ -253,7 +253,7 @@ Partial Class fmIPManagement
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnChange As System.Windows.Forms.Button
     Friend WithEvents cmbEditFileName As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
@@ -269,7 +269,7 @@ Partial Class fmIPManagement
     Friend WithEvents txtPDNS As System.Windows.Forms.TextBox
     Friend WithEvents txtSDNS As System.Windows.Forms.TextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents btnBatDel As System.Windows.Forms.Button
     Friend WithEvents lblChangeMsg As System.Windows.Forms.Label
 End Class

@@ -13,7 +13,7 @@ Public Class fmIPManagement
         Return System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
     End Function
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+    Private Sub btnChange_Click(sender As System.Object, e As System.EventArgs) Handles btnChange.Click
         Dim EditFileName As String
         Try
             ' SelectedItem is Nothing when no file is chosen; the resulting exception is caught
@@ -99,7 +99,7 @@ Public Class fmIPManagement
     ''' instead of clearing it.
     ''' </summary>
     Dim countComView As Integer
-    Private Sub Form2_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub fmIPManagement_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         countComView = 0
         Dim di As New System.IO.DirectoryInfo(PathName)
         Dim fs As IO.FileSystemInfo
@@ -239,7 +239,7 @@ Public Class fmIPManagement
     ''' Refreshes Form1's list before closing so that deleted files disappear there; listing errors
     ''' are ignored.
     ''' </summary>
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+    Private Sub btnClose_Click(sender As System.Object, e As System.EventArgs) Handles btnClose.Click
         lblChangeMsg.Text = ""
         cmbEditFileName.Items.Clear()
 

@@ -119,8 +119,8 @@ Public Class DialogTests
         Run(Sub()
                 edit.txtIPadd.Text = "192.168.0.120"
                 edit.txtSDNS.Text = "192.168.0.2"
-                edit.Button1.PerformClick()
-                edit.Button2.PerformClick()
+                edit.btnChange.PerformClick()
+                edit.btnClose.PerformClick()
             End Sub)
         edit = OpenDialog(Of fmIPManagement)(Function(f) f.編集削除EToolStripMenuItem1)
         Run(Sub() edit.cmbEditFileName.SelectedItem = "sample_192.168.0.100.bat")
@@ -133,7 +133,7 @@ Public Class DialogTests
         Dim edit = OpenDialog(Of fmIPManagement)(Function(f) f.編集削除EToolStripMenuItem1)
         Run(Sub()
                 edit.cmbEditFileName.SelectedItem = "dhcp.bat"
-                edit.Button1.PerformClick()
+                edit.btnChange.PerformClick()
             End Sub)
         Assert.Contains("netsh interface ip set address ""ローカル エリア接続"" dhcp", Bat("dhcp.bat"))
         Run(Sub()
@@ -145,7 +145,7 @@ Public Class DialogTests
         Run(Sub() edit.btnBatDel.PerformClick())
         Assert.False(File.Exists(Path.Combine(Folder, "dhcp.bat")))
         Assert.Equal({"sample_192.168.0.100.bat"}, Run(Function() edit.cmbEditFileName.Items.Cast(Of String)().ToArray()))
-        Run(Sub() edit.Button2.PerformClick())
+        Run(Sub() edit.btnClose.PerformClick())
         Assert.Equal({"sample_192.168.0.100.bat"}, Items(Function(f) f.lstBatFile))
     End Sub
 
