@@ -321,20 +321,17 @@ Public Class fmIPCreate
         Dim loc0 = 0
         Dim loc1 = 0
         Dim loc2 = 0
-        Dim loc3 As String = Nothing
-        Dim loc4 As String = Nothing
-        Dim loc5 As String = Nothing
-        Dim loc6 As String = Nothing
-        Dim a As String
-        a = ans
+        Dim octet1 As String = Nothing
+        Dim octet2 As String = Nothing
+        Dim octet3 As String = Nothing
+        Dim octet4 As String = Nothing
 
         ' アドレスの全文字数を取得
-        Dim add As Integer = a.Length()
+        Dim addLength As Integer = ans.Length()
         '_______________________________________
         ' IPアドレスが空白でないかチェック
         '_______________________________________
-        If a = "" Then
-            ans = True
+        If ans = "" Then
             Return True
 
         Else
@@ -344,16 +341,16 @@ Public Class fmIPCreate
         '_______________________________________
         ' IPアドレスの文字数 7～15であることのチェック
         '_______________________________________
-        If add > 6 Then
+        If addLength > 6 Then
             ' IPアドレスは7文字以上
-            If add < 16 Then
+            If addLength < 16 Then
                 ' IPアドレスは15文字以下
                 '_______________________________________
                 ' IPアドレスに「.」が３つであることのチェック
                 '_______________________________________
                 Do
                     ' IndexOf returns -1 when no further dot exists, which ends the loop.
-                    loc = a.IndexOf(mes, loc) ' 最初に見つかう位置
+                    loc = ans.IndexOf(mes, loc) ' 最初に見つかう位置
                     ' i = 0 の時、１つ目の「.」の位置
                     ' i = 1 の時、２つ目の「.」の位置
                     ' i = 2 の時、３つ目の「.」の位置
@@ -382,75 +379,66 @@ Public Class fmIPCreate
                     '_______________________________________
                     ' ４つのIP数字が、規定された数字であることのチェック
                     '_______________________________________
-                    loc3 = a.Substring(0, loc0)
-                    Console.WriteLine("FirstIP:" & loc3.ToString)
+                    octet1 = ans.Substring(0, loc0)
+                    Console.WriteLine("FirstIP:" & octet1)
 
-                    loc4 = a.Substring(loc0 + 1, loc1 - loc0 - 1)
-                    Console.WriteLine("SecondIP:" & loc4)
+                    octet2 = ans.Substring(loc0 + 1, loc1 - loc0 - 1)
+                    Console.WriteLine("SecondIP:" & octet2)
 
-                    loc5 = a.Substring(loc1 + 1, loc2 - loc1 - 1)
-                    Console.WriteLine("ThirdIP:" & loc5)
+                    octet3 = ans.Substring(loc1 + 1, loc2 - loc1 - 1)
+                    Console.WriteLine("ThirdIP:" & octet3)
 
                     ' A trailing dot or two dots in a row leave an empty part; CDbl throws on it
                     ' and the Catch returns False.
-                    loc6 = a.Substring(loc2 + 1, add - loc2 - 1)
-                    Console.WriteLine("FourthIP:" & loc6)
+                    octet4 = ans.Substring(loc2 + 1, addLength - loc2 - 1)
+                    Console.WriteLine("FourthIP:" & octet4)
 
                     ' 最後のテスト（４つのパラメーターが数字かどうか、規定された数値の中に収まっているか）
                     Try
                         ' Greater than -1 and less than 256 means 0 to 255 inclusive.
-                        If CDbl(loc3) > -1 AndAlso CDbl(loc3) < 256 Then
+                        If CDbl(octet1) > -1 AndAlso CDbl(octet1) < 256 Then
 
-                            If CDbl(loc4) > -1 AndAlso CDbl(loc4) < 256 Then
+                            If CDbl(octet2) > -1 AndAlso CDbl(octet2) < 256 Then
 
-                                If CDbl(loc5) > -1 AndAlso CDbl(loc5) < 256 Then
+                                If CDbl(octet3) > -1 AndAlso CDbl(octet3) < 256 Then
 
-                                    If CDbl(loc6) > -1 AndAlso CDbl(loc6) < 256 Then
-                                        ans = True
+                                    If CDbl(octet4) > -1 AndAlso CDbl(octet4) < 256 Then
                                         Return True
 
                                     Else
-                                        ans = False
                                         Return False
                                     End If
 
                                 Else
-                                    ans = False
                                     Return False
 
                                 End If
 
                             Else
-                                ans = False
                                 Return False
 
                             End If
 
                         Else
-                            ans = False
                             Return False
                         End If
 
                     Catch eErr As Exception
-                        ans = False
                         Return False
 
                     End Try
 
                 Else
-                    ans = False
                     Return False
 
                 End If
 
             Else
-                ans = False
                 Return False
 
             End If
 
         Else
-            ans = False
             Return False
 
         End If
