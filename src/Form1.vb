@@ -58,7 +58,6 @@ Public Class Form1
     Dim strChkNowStatusFile As String = Nothing
     Dim blnAnsPingCheck As Boolean = False
     Dim blnPingChek As Boolean = False
-    Dim ans_ping_check As Boolean = False
     Dim batReSetFilePath As String
     Dim batReSetFileName As String
     Dim blnIniIpTroughCheck As Boolean = False
@@ -614,11 +613,11 @@ laneCableNone:
 
     ''' <summary>
     ''' Pings Ping1, then Ping2 only if Ping1 fails; either reply gives True. A host that cannot be
-    ''' resolved makes Network.Ping throw, which is caught and returned as False. The parameter is
-    ''' ByVal, so setting it does not reach the caller. Called from BackgroundWorker threads, so
-    ''' the ini values are read into locals and the label is set on the form's thread.
+    ''' resolved makes Network.Ping throw, which is caught and returned as False. Called from
+    ''' BackgroundWorker threads, so the ini values are read into locals and the label is set on
+    ''' the form's thread.
     ''' </summary>
-    Public Function subPingCheck(ByVal ans_ping_check As String) As Boolean
+    Public Function subPingCheck() As Boolean
         Dim IniFileName, IniGetString As String
         Dim strGetIPAdd01 As String
         Dim strGetIPAdd02 As String
@@ -656,24 +655,20 @@ laneCableNone:
                 Invoke(New MethodInvoker(Sub() lblMsg.Text = strGetIPAdd01 & " へのPing送信失敗"))
 
             Else
-                ans_ping_check = False
                 Return False
             End If
         Catch ex As Exception
-            ans_ping_check = False
             Return False
         End Try
 
-        ans_ping_check = True
         Return True
     End Function
 
     ''' <summary>
     ''' Appends every address the local host name resolves to; callers clear lstIP first. The host
-    ''' name is resolved again on each pass, and z is ByVal, so setting it has no effect. An error
-    ''' mid-loop leaves a partial list.
+    ''' name is resolved again on each pass. An error mid-loop leaves a partial list.
     ''' </summary>
-    Public Sub subProcedure_IPListView(ByVal z As Integer)
+    Public Sub subProcedure_IPListView()
 
         Dim intCount As Integer = 0
         intCount = System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName()).AddressList.Length
@@ -684,11 +679,9 @@ laneCableNone:
             Next
         Catch ex As Exception
         End Try
-
-        z = 1
     End Sub
 
-    Public Sub subProcedure_NowIPListCheck(ByRef nip As String)
+    Public Sub subProcedure_NowIPListCheck(ByRef nip As Integer)
         Dim intCount As Integer = 0
         ' Holds up to 101 addresses. More raise an index error, which is caught and gives 0.
         Dim ArrowListIp(100) As String
@@ -898,7 +891,7 @@ laneCableNone:
             GroupBox1.BackColor = Color.Navy
 
             lstIP.Items.Clear()
-            Call subProcedure_IPListView(1)
+            Call subProcedure_IPListView()
 
             ProgressBar1.Value = 100
             ProgressBar1.Visible = False
@@ -1021,16 +1014,8 @@ laneCableNone:
         doManualBatFileAllPath = PathName & "\" & setManualBatFile
         '実行したバッチファイルの削除専用フルパス。拡張子.BAT含む
 
-        Dim delete_AutoIPSetFile As String
-
-        delete_AutoIPSetFile = lstBatFile.SelectedItem.ToString
-
         Try
-            Dim FileNameFull As String
-
-            FileNameFull = PathName & "\" & delete_AutoIPSetFile
-
-            System.IO.File.Delete(FileNameFull)
+            System.IO.File.Delete(doManualBatFileAllPath)
             lblMsg.Text = setManualBatFile & "ファイルを削除しました。"
         Catch ex As Exception
             MsgBox("ファイルが見つからないか、他のプログラムで使用中です。")
@@ -1142,10 +1127,10 @@ laneCableNone:
 
     ''' <summary>
     ''' Called on bwPingCheck's worker thread. Returns False at once when only the loopback address
-    ''' is found; otherwise returns the subPingCheck result. ans_ping is ByVal, so assigning it
-    ''' stays local. The list timer is started on the form's thread, whose message loop runs it.
+    ''' is found; otherwise returns the subPingCheck result. The list timer is started on the
+    ''' form's thread, whose message loop runs it.
     ''' </summary>
-    Public Function Ping_Check_Only(ByVal ans_ping As String) As Boolean
+    Public Function Ping_Check_Only() As Boolean
         Dim ans_ipAutoSet_check As Integer = 1
 
         subProcedure_NowIPListCheck(ans_ipAutoSet_check)
@@ -1153,7 +1138,6 @@ laneCableNone:
         If ans_ipAutoSet_check = 127 Then
             tmr_listIPView.Interval = 1000
             Invoke(New MethodInvoker(AddressOf tmr_listIPView.Start))
-            ans_ping = False
 
             Return False
         Else
@@ -1162,16 +1146,7 @@ laneCableNone:
         End If
 
         '-----------------------------------------------------------------
-        Dim PingResultO As Boolean = False
-
-        PingResultO = subPingCheck(1)
-        If PingResultO = True Then
-            ans_ping = True
-            Return True
-        Else
-            ans_ping = False
-            Return False
-        End If
+        Return subPingCheck()
     End Function
 
     ''' <summary>
@@ -1179,7 +1154,7 @@ laneCableNone:
     ''' </summary>
     Private Sub tmr_listIPView_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_listIPView.Tick
         lstIP.Items.Clear()
-        Call subProcedure_IPListView(1)
+        Call subProcedure_IPListView()
         tmr_listIPView.Stop()
     End Sub
 
@@ -1332,7 +1307,7 @@ laneCableNone:
 
     Private Sub tmrAutoIPListView_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrAutoIPListView.Tick
         lstIP.Items.Clear()
-        Call subProcedure_IPListView(1)
+        Call subProcedure_IPListView()
     End Sub
 
     Private Sub シリアル登録SNToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles シリアル登録SNToolStripMenuItem.Click
@@ -1468,7 +1443,7 @@ ERRORRW:
 
 
     Private Sub bwPingCheck_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwPingCheck.DoWork
-        blnAnsPingCheck = Ping_Check_Only(1)
+        blnAnsPingCheck = Ping_Check_Only()
 
     End Sub
 
@@ -1521,7 +1496,7 @@ ERRORRW:
         Application.DoEvents()
 
         lstIP.Items.Clear()
-        Call subProcedure_IPListView(1)
+        Call subProcedure_IPListView()
 
         Application.DoEvents()
 
@@ -1542,7 +1517,7 @@ ERRORRW:
     ''' </summary>
     Private Sub bwIPAutoSetStart_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwIPAutoSetStart.DoWork
 
-        blnPingChek = subPingCheck(ans_ping_check)
+        blnPingChek = subPingCheck()
 
     End Sub
 
@@ -1562,7 +1537,7 @@ ERRORRW:
         End If
 
         lstIP.Items.Clear()
-        Call subProcedure_IPListView(1)
+        Call subProcedure_IPListView()
 
         Dim dic As New IO.DirectoryInfo(PathName)
 
@@ -1671,7 +1646,7 @@ ERRORRW:
                 Application.DoEvents()
                 System.Threading.Thread.Sleep(3000)
 
-                blnPingChek = subPingCheck(ans_ping_check)
+                blnPingChek = subPingCheck()
                 If blnPingChek = True Then
                     IpResetStatus = True
 
@@ -1689,7 +1664,7 @@ ERRORRW:
         If IpResetStatus = True Then
 
             lstIP.Items.Clear()
-            Call subProcedure_IPListView(1)
+            Call subProcedure_IPListView()
 
             Dim diIO As New IO.DirectoryInfo(PathName)
 
@@ -1791,7 +1766,7 @@ ERRORRW:
 
     Private Sub bwSubPingCheck_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwSubPingCheck.DoWork
 
-        blnPingCheck = subPingCheck(ans_ping_check)
+        blnPingCheck = subPingCheck()
 
     End Sub
 

@@ -25,7 +25,7 @@ Public Class DialogTests
     <Fact>
     Public Sub OptionsOkWritesThePingTargetsAndCancelLeavesThem()
         SetPings("nohost.invalid", "nohost.invalid")
-        Assert.False(Run(Function() Main().subPingCheck("")))
+        Assert.False(Run(Function() Main().subPingCheck()))
 
         Dim options = OpenDialog(Of fmOprion)(Function(f) f.オプションOToolStripMenuItem)
         Assert.Equal("nohost.invalid", Run(Function() options.txtPing1.Text))
@@ -36,7 +36,7 @@ Public Class DialogTests
             End Sub)
         Assert.Equal("127.0.0.1", Ini("chkPing", "Ping1"))
         Assert.Equal("localhost", Ini("chkPing", "Ping2"))
-        Assert.True(Run(Function() Main().subPingCheck("")))
+        Assert.True(Run(Function() Main().subPingCheck()))
 
         Dim before = File.ReadAllText(Path.Combine(Folder, "data.ini"))
         options = OpenDialog(Of fmOprion)(Function(f) f.オプションOToolStripMenuItem)
