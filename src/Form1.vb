@@ -1590,7 +1590,6 @@ ERRORRW:
 
             'batは文字コード シフトjis
             'テキストファイル読み込み
-            Dim TextLine As String = String.Empty
             Dim objReader As New System.IO.StreamReader(batReSetFilePath, System.Text.Encoding.GetEncoding("shift_jis"))
 
             Dim ans_insert As String
@@ -1625,8 +1624,6 @@ ERRORRW:
 
                     End If
                 End If
-
-                TextLine = TextLine & ans_insert2 & System.Environment.NewLine
             Loop
 
 

@@ -12,9 +12,6 @@ Imports System.Net.NetworkInformation
 Public Class fmIPCreate
 
     '___________________________ グローバル変数 ____________________________
-    Dim IniFileName As String
-    Dim IniGet As Integer
-    Dim IniGetString As String
     ''' <summary>
     ''' Batch files are written to this folder, and the close handler lists *.bat from the same
     ''' folder, so both must keep using PathName.
@@ -43,7 +40,6 @@ Public Class fmIPCreate
         Dim arrayNic As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces()
 
         Dim NameChk As Boolean = False
-        Dim NicCount As Integer = 0
 
         ' ローカルエリア接続が存在するか確認する。
         For Each intNic In arrayNic

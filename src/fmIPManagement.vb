@@ -128,9 +128,6 @@ Public Class fmIPManagement
 
         Dim cmb As ComboBox = DirectCast(sender, ComboBox)
 
-        'テキストファイルの内容を格納する変数
-        Dim strAll As String = String.Empty
-
         Dim File As String
         '選択されたバッチファイルからデータ抽出
         File = PathName & "\" & cmb.SelectedItem.ToString
@@ -139,7 +136,6 @@ Public Class fmIPManagement
         Do While sr.Peek() > -1
             Dim strLine As String = sr.ReadLine()
 
-            Dim InStrRecordNo As Integer
             '■ adapter、ipアドレス、サブネットマスク、デフォルトゲートウェイ、プライマリDNS、セカンダリDNS
             '引数 String 検索元の文字列。
             '引数 SubString 検索する文字列。
@@ -228,8 +224,6 @@ Public Class fmIPManagement
                 txtSDNS.Text = SDNS
                 txtSDNS.ForeColor = Color.Black
             End If
-            '取得したテキストファイルを、上記変数に継加して保存
-            strAll = strAll + strLine + System.Environment.NewLine
         Loop
         sr.Close()
 
