@@ -148,7 +148,7 @@ Public Module Ui
 
     Public Function Ini(section As String, key As String) As String
         Dim buffer = Space(255)
-        Form1.IniFileHandler.GetPrivateProfileString(section, key, "", buffer, 255, Path.Combine(Folder, "data.ini"))
+        Form1.IniFileHandler.GetPrivateProfileString(section, key, "", buffer, Len(buffer), Path.Combine(Folder, "data.ini"))
         Return buffer.Substring(0, buffer.IndexOf(vbNullChar))
     End Function
 
